@@ -24,6 +24,17 @@ Public Class Form1
         EventsAreEnabled = True
     End Sub
 
+    ' False while the form loads, so the combo events do not act on half-set options.
+    Private EventsAreEnabled As Boolean
+
+    ''' <summary>
+    ''' The program's title and version: major.minor, or all four parts when fullVersion is set.
+    ''' </summary>
+    Private Function AppTitleAndVersion(ByVal fullVersion As Boolean) As String
+        Dim ver As Version = GetType(Form1).Assembly.GetName.Version
+        Return Me.ProductName & " " & ver.ToString(If(fullVersion, 4, 2))
+    End Function
+
     Private Sub Form_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Save the options in the INI file
@@ -43,6 +54,75 @@ Public Class Form1
             sockServer = Nothing
         End If
 
+    End Sub
+
+#End Region
+
+#Region " INI file "
+
+    ' The options kept in the INI file, as "Section/Key" and the control that shows each.
+    Private Function IniOptions() As Dictionary(Of String, Control)
+        Return New Dictionary(Of String, Control) From {
+            {"Server/Address", txt_ServerAddr}, {"Server/Port", txt_ServerPort},
+            {"Server/Timeout", txt_ServerTimeout}, {"Server/NoDelay", chk_ServerNoDelay},
+            {"Client/Address", txt_ClientAddr}, {"Client/Port", txt_ClientPort},
+            {"Client/Timeout", txt_ClientTimeout}, {"Client/NoDelay", chk_ClientNoDelay},
+            {"COM/PortName", cmb_PortName}, {"COM/BaudRate", txt_BaudRate},
+            {"COM/DataBits", cmb_DataBits}, {"COM/Parity", cmb_Parity},
+            {"COM/StopBits", cmb_StopBits}, {"COM/Handshake", cmb_Handshake}}
+    End Function
+
+    Private Function IniFile() As String
+        Return Path.Combine(Application.StartupPath, "TalviTo.ini")
+    End Function
+
+    ''' <summary>
+    ''' Shows the saved options. A missing file or key leaves the control as it is, and so does a
+    ''' combo value that is not in its list.
+    ''' </summary>
+    Private Sub Load_INI()
+        If Not File.Exists(IniFile()) Then Exit Sub
+        Dim values As New Dictionary(Of String, String)
+        Dim section As String = ""
+        For Each line As String In File.ReadAllLines(IniFile())
+            line = line.Trim
+            If line.StartsWith("[") AndAlso line.EndsWith("]") Then
+                section = line.Substring(1, line.Length - 2)
+            ElseIf line.Contains("=") Then
+                Dim eq As Integer = line.IndexOf("=")
+                values(section & "/" & line.Substring(0, eq).Trim) = line.Substring(eq + 1).Trim
+            End If
+        Next
+        For Each opt As KeyValuePair(Of String, Control) In IniOptions()
+            If Not values.ContainsKey(opt.Key) Then Continue For
+            Dim value As String = values(opt.Key)
+            If TypeOf opt.Value Is CheckBox Then
+                CType(opt.Value, CheckBox).Checked = (value = Boolean.TrueString)
+            ElseIf TypeOf opt.Value Is ComboBox Then
+                Dim index As Integer = CType(opt.Value, ComboBox).FindStringExact(value)
+                If index >= 0 Then CType(opt.Value, ComboBox).SelectedIndex = index
+            Else
+                opt.Value.Text = value
+            End If
+        Next
+    End Sub
+
+    Private Sub Save_INI()
+        Dim section As String = ""
+        Using writer As New StreamWriter(IniFile())
+            For Each opt As KeyValuePair(Of String, Control) In IniOptions()
+                Dim key() As String = opt.Key.Split("/"c)
+                If key(0) <> section Then
+                    section = key(0)
+                    writer.WriteLine("[" & section & "]")
+                End If
+                If TypeOf opt.Value Is CheckBox Then
+                    writer.WriteLine(key(1) & "=" & CType(opt.Value, CheckBox).Checked)
+                Else
+                    writer.WriteLine(key(1) & "=" & opt.Value.Text)
+                End If
+            Next
+        End Using
     End Sub
 
 #End Region
