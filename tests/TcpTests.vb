@@ -40,6 +40,7 @@ Public Class TcpTests
             Using peer As New TcpClient("127.0.0.1", 50311)
                 host.WaitForStatus("Client connected")
             End Using
+            host.WaitForStatus("Client disconnected")
             host.Ui(Sub() f.btn_Server.PerformClick())
             host.WaitForStatus("Server stopped")
             Assert.Throws(Of SocketException)(Function() New TcpClient("127.0.0.1", 50311))
