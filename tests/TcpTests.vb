@@ -1,4 +1,5 @@
 Imports System.Net
+Imports System.Threading.Tasks
 
 ''' <summary>
 ''' Server and client mode on the TCP side: the bytes, the counters and the status box.
@@ -15,6 +16,12 @@ Public Class TcpTests
             got += n
         End While
         Return data
+    End Function
+
+    Private Shared Function Accept(ByVal server As TcpListener) As TcpClient
+        Dim accepted As Task(Of TcpClient) = server.AcceptTcpClientAsync()
+        Assert.True(accepted.Wait(10000), "the client did not connect")
+        Return accepted.Result
     End Function
 
     <Fact>
@@ -77,7 +84,7 @@ Public Class TcpTests
             Dim server As New TcpListener(IPAddress.Loopback, 50312)
             server.Start()
             Try
-                Using peer As TcpClient = server.AcceptTcpClient()
+                Using peer As TcpClient = Accept(server)
                     host.WaitForStatus("Connected to 127.0.0.1:50312")
                     peer.GetStream.Write({1, 2, 3, 4}, 0, 4)
                     host.WaitFor(Function() f.lbl_RxData.Text = "4", "RX bytes 4")
@@ -87,7 +94,7 @@ Public Class TcpTests
                 End Using
                 ' A lost connection counts as not reachable: the client connects again.
                 host.WaitForStatus("Connection closed")
-                Using again As TcpClient = server.AcceptTcpClient()
+                Using again As TcpClient = Accept(server)
                     host.WaitForStatus("Connected to 127.0.0.1:50312")
                     host.Ui(Sub() f.btn_Client.PerformClick())
                     host.WaitForStatus("Client stopped")
