@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Threading.Tasks
 
 ' The forms share one INI file and the TCP ports, so the tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -54,10 +55,32 @@ Public Class FormHost
         Return GetType(Form1).GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Form)
     End Function
 
-    ''' <summary>Closes the window as its close box does.</summary>
+    ''' <summary>
+    ''' Closes the window as its close box does, then its COM port, as the program's end would.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         If m_Thread.IsAlive Then Ui(Sub() Form.Close())
         Assert.True(m_Thread.Join(20000), "Form1 did not close")
+        Member("ComPort").Close()
     End Sub
+
+    ''' <summary>Reads count bytes from a socket or a serial port, 10 s at most.</summary>
+    Public Shared Function ReadBytes(ByVal stream As Stream, ByVal count As Integer) As Byte()
+        stream.ReadTimeout = 10000
+        Dim data(count - 1) As Byte
+        Dim got As Integer = 0
+        While got < count
+            Dim n As Integer = stream.Read(data, got, count - got)
+            Assert.True(n > 0, "connection closed")
+            got += n
+        End While
+        Return data
+    End Function
+
+    Public Shared Function Accept(ByVal server As TcpListener) As TcpClient
+        Dim accepted As Task(Of TcpClient) = server.AcceptTcpClientAsync()
+        Assert.True(accepted.Wait(10000), "the client did not connect")
+        Return accepted.Result
+    End Function
 
 End Class

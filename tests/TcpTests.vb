@@ -1,28 +1,9 @@
 Imports System.Net
-Imports System.Threading.Tasks
 
 ''' <summary>
 ''' Server and client mode on the TCP side: the bytes, the counters and the status box.
 ''' </summary>
 Public Class TcpTests
-
-    Private Shared Function ReadBytes(ByVal stream As NetworkStream, ByVal count As Integer) As Byte()
-        stream.ReadTimeout = 10000
-        Dim data(count - 1) As Byte
-        Dim got As Integer = 0
-        While got < count
-            Dim n As Integer = stream.Read(data, got, count - got)
-            Assert.True(n > 0, "connection closed")
-            got += n
-        End While
-        Return data
-    End Function
-
-    Private Shared Function Accept(ByVal server As TcpListener) As TcpClient
-        Dim accepted As Task(Of TcpClient) = server.AcceptTcpClientAsync()
-        Assert.True(accepted.Wait(10000), "the client did not connect")
-        Return accepted.Result
-    End Function
 
     <Fact>
     Public Sub Server_CountsBothWaysAndStopsListening()
@@ -39,7 +20,7 @@ Public Class TcpTests
                 peer.GetStream.Write({1, 2, 3, 4, 5}, 0, 5)
                 host.WaitFor(Function() f.lbl_RxData.Text = "5", "RX bytes 5")
                 host.Member("sockServer").SendData(New Byte() {7, 8, 9, 0}, 3)
-                Assert.Equal(New Byte() {7, 8, 9}, ReadBytes(peer.GetStream, 3))
+                Assert.Equal(New Byte() {7, 8, 9}, FormHost.ReadBytes(peer.GetStream, 3))
                 host.WaitFor(Function() f.lbl_TxData.Text = "3", "TX bytes 3")
             End Using
             host.WaitForStatus("Client disconnected")
@@ -84,17 +65,17 @@ Public Class TcpTests
             Dim server As New TcpListener(IPAddress.Loopback, 50312)
             server.Start()
             Try
-                Using peer As TcpClient = Accept(server)
+                Using peer As TcpClient = FormHost.Accept(server)
                     host.WaitForStatus("Connected to 127.0.0.1:50312")
                     peer.GetStream.Write({1, 2, 3, 4}, 0, 4)
                     host.WaitFor(Function() f.lbl_RxData.Text = "4", "RX bytes 4")
                     host.Member("sockClient").SendData(New Byte() {5, 6}, 2)
-                    Assert.Equal(New Byte() {5, 6}, ReadBytes(peer.GetStream, 2))
+                    Assert.Equal(New Byte() {5, 6}, FormHost.ReadBytes(peer.GetStream, 2))
                     host.WaitFor(Function() f.lbl_TxData.Text = "2", "TX bytes 2")
                 End Using
                 ' A lost connection counts as not reachable: the client connects again.
                 host.WaitForStatus("Connection closed")
-                Using again As TcpClient = Accept(server)
+                Using again As TcpClient = FormHost.Accept(server)
                     host.WaitForStatus("Connected to 127.0.0.1:50312")
                     host.Ui(Sub() f.btn_Client.PerformClick())
                     host.WaitForStatus("Client stopped")
