@@ -13,13 +13,10 @@ Public Class AsynchronousClient
     ' Milliseconds RetryConnection waits before it connects again.
     Private Const RetryDelay As Integer = 1000
 
-    Private ReadOnly m_Address As String
-    Private ReadOnly m_Port As Integer
     Private m_RetryTimer As Timer
 
     Public Sub New(ByVal address As String, ByVal port As Integer)
-        m_Address = address
-        m_Port = port
+        MyBase.New(address, port)
     End Sub
 
     ''' <summary>

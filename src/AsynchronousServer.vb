@@ -8,13 +8,10 @@ Imports System.Net.Sockets
 Public Class AsynchronousServer
     Inherits AsynchronousSocket
 
-    Private ReadOnly m_Address As String
-    Private ReadOnly m_Port As Integer
     Private m_Listener As Socket
 
     Public Sub New(ByVal address As String, ByVal port As Integer)
-        m_Address = address
-        m_Port = port
+        MyBase.New(address, port)
     End Sub
 
     ''' <summary>

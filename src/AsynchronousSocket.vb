@@ -1,9 +1,9 @@
 Imports System.Net.Sockets
 
 ''' <summary>
-''' The connected side that AsynchronousServer and AsynchronousClient share: it applies the send
-''' options to the connection, reads the peer's bytes and sends the form's bytes. Its events come
-''' from socket threads.
+''' What AsynchronousServer and AsynchronousClient share: the address and port, and the connected
+''' side, which applies the send options, reads the peer's bytes and sends the form's bytes. Its
+''' events come from socket threads.
 ''' </summary>
 Public MustInherit Class AsynchronousSocket
 
@@ -14,10 +14,18 @@ Public MustInherit Class AsynchronousSocket
     Public Event dataSent(ByVal buffer() As Byte, ByVal bytesSent As Int32)
     Public Event logEntry(ByVal strData As String)
 
+    ' The address and port to listen on or to connect to.
+    Protected ReadOnly m_Address As String
+    Protected ReadOnly m_Port As Integer
     ' The connection to the peer, Nothing while there is none.
     Private m_Socket As Socket
     ' Set on stop: from then on no event is raised.
     Protected m_Stopped As Boolean
+
+    Protected Sub New(ByVal address As String, ByVal port As Integer)
+        m_Address = address
+        m_Port = port
+    End Sub
 
     ''' <summary>
     ''' Called on a socket thread when the peer closes the connection or it fails.

@@ -1,5 +1,4 @@
 Imports System.Drawing
-Imports System.IO.Ports
 Imports System.Net
 Imports System.Reflection
 

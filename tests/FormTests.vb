@@ -6,7 +6,7 @@ Public Class FormTests
     <Fact>
     Public Sub Start_ShowsCaptionCombosAndSavedOptions()
         File.WriteAllLines(FormHost.IniFile, {"[Server]", "Port=50123", "[Client]", "NoDelay=False",
-                                              "[COM]", "BaudRate=19200", "Parity=Even", "Handshake=Bogus"})
+                                              "[COM]", "PortName=/dev/ttyS90", "BaudRate=19200", "Parity=Even", "Handshake=Bogus"})
         Using host As New FormHost
             Dim f As Form1 = host.Form
             host.Ui(Sub()
@@ -21,6 +21,8 @@ Public Class FormTests
                         Assert.Equal("None", f.cmb_Handshake.Text)
                         Assert.Equal("One", f.cmb_StopBits.Text)
                         Dim port As IO.Ports.SerialPort = host.Member("ComPort")
+                        Assert.True(port.IsOpen)
+                        Assert.Equal("/dev/ttyS90", port.PortName)
                         Assert.Equal(19200, port.BaudRate)
                         Assert.Equal(IO.Ports.Parity.Even, port.Parity)
                     End Sub)
