@@ -37,6 +37,7 @@ Public Class TcpTests
 
     <Fact>
     Public Sub Server_PortInUse_IsLogged()
+        File.Delete(FormHost.IniFile)
         Dim other As New TcpListener(IPAddress.Loopback, 50313)
         other.Start()
         Try
