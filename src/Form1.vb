@@ -41,6 +41,7 @@ Public Class Form1
         Save_INI()
 
         If ComPort.IsOpen Then ComPort.DiscardInBuffer()
+        ComPort.Close()
 
         ' Close TCP client
         If sockClient IsNot Nothing Then
@@ -308,7 +309,7 @@ Public Class Form1
     End Sub
     Private Sub sockClient_serverNotReachable(ByVal sSocket As Socket) Handles sockClient.serverNotReachable
         ' Each serverNotReachable event triggers another connection attempt.
-        sockClient.RetryConnection()
+        sockClient?.RetryConnection()
     End Sub
     Private Sub sockClient_dataSent(ByVal buffer() As Byte, ByVal bytesSent As Int32) Handles sockClient.dataSent
         UpdateTxData(bytesSent)
@@ -393,8 +394,8 @@ Public Class Form1
             End While
             ' Usually only one of these is set, because opening either mode first closes the
             ' other.
-            If sockServer IsNot Nothing Then sockServer.SendData(buffer, numBytesRead)
-            If sockClient IsNot Nothing Then sockClient.SendData(buffer, numBytesRead)
+            sockServer?.SendData(buffer, numBytesRead)
+            sockClient?.SendData(buffer, numBytesRead)
         Loop While ComPort.BytesToRead > 0
     End Sub
 #End Region
