@@ -56,12 +56,11 @@ Public Class FormHost
     End Function
 
     ''' <summary>
-    ''' Closes the window as its close box does, then its COM port, as the program's end would.
+    ''' Closes the window as its close box does; the form closes its COM port.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         If m_Thread.IsAlive Then Ui(Sub() Form.Close())
         Assert.True(m_Thread.Join(20000), "Form1 did not close")
-        Member("ComPort").Close()
     End Sub
 
     ''' <summary>Reads count bytes from a socket or a serial port, 10 s at most.</summary>
