@@ -369,9 +369,9 @@ Public Class Form1
         ComPort.StopBits = [Enum].Parse(GetType(StopBits), cmb_StopBits.Text)
         ComPort.Handshake = [Enum].Parse(GetType(Handshake), cmb_Handshake.Text)
 
-        ' -1 is SerialPort.InfiniteTimeout: reads and writes wait as long as needed.
-        ComPort.ReadTimeout = -1
-        ComPort.WriteTimeout = -1
+        ' Reads and writes wait as long as needed.
+        ComPort.ReadTimeout = SerialPort.InfiniteTimeout
+        ComPort.WriteTimeout = SerialPort.InfiniteTimeout
     End Sub
 
 #Region " Data Received "
