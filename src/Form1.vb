@@ -140,8 +140,7 @@ Public Class Form1
 
     Private Sub InitComboPortNames()
         cmb_PortName.Items.Clear()
-        Dim names() As String = SerialPort.GetPortNames
-        For Each port As String In names
+        For Each port As String In SerialPort.GetPortNames
             cmb_PortName.Items.Add(port)
         Next
         ' The placeholder keeps SelectedIndex 0 valid. Opening a port with that name fails, and
