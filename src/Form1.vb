@@ -313,7 +313,7 @@ Public Class Form1
     Private Sub sockClient_dataSent(ByVal buffer() As Byte, ByVal bytesSent As Int32) Handles sockClient.dataSent
         UpdateTxData(bytesSent)
     End Sub
-    Private Sub sockclient_logEntry(ByVal strData As String) Handles sockClient.logEntry
+    Private Sub sockClient_logEntry(ByVal strData As String) Handles sockClient.logEntry
         Debug.Print(strData)
         UpdateStatus(strData)
     End Sub
