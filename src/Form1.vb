@@ -1,5 +1,3 @@
-Imports TalviTo.AsynchronousServer
-Imports TalviTo.AsynchronousClient
 Imports System.IO
 Imports System.IO.Ports
 Imports System.Net.Sockets
